@@ -54,7 +54,7 @@ Public Class Form1Tests
     End Function
 
     Shared Function Corners(box As String()) As Double()()
-        Return Enumerable.Range(0, 8).Select(Function(i) box.Skip(3 + 3 * i).Take(3).Select(AddressOf Double.Parse).ToArray()).ToArray()
+        Return Enumerable.Range(0, 8).Select(Function(i) box.Skip(3 + 3 * i).Take(3).Select(Function(s) Double.Parse(s, Globalization.CultureInfo.InvariantCulture)).ToArray()).ToArray()
     End Function
 
     ' Clicks the button and checks that each corner of the first copy (lines 11 to 18) goes to f(corner).
