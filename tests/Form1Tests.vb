@@ -133,11 +133,15 @@ Public Class Form1Tests
 
     <Fact>
     Sub WriteDeleteDefineAndReadGroup()
+        ' Nothing is reported as written or read before there is a group or a file.
+        Assert.Equal("", Message("Button8"))
+        Assert.Equal("", Message("Button10"))
         Click("Button1", "Button2")
         Assert.Equal("save group to cabinet.ewd", Message("Button8"))
         Assert.True(IO.File.Exists("cabinet.ewd"))
         Click("Button9")
         Assert.Equal(0, draw.GetEntSize)
+        Assert.Equal("", Message("Button8"))
         Assert.Equal("read group from cabinet.ewd", Message("Button10"))
         Assert.Equal(1, draw.GetEntSize)
         Assert.Equal("cabinet", draw.GetGroupName(draw.GetEntID(1)))

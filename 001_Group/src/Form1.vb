@@ -131,8 +131,10 @@ Public Class Form1
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        AxEWdraw1.WriteGroup(group, "cabinet.ewd")
-        MsgBox("save group to cabinet.ewd")
+        If AxEWdraw1.IsGroup(group) Then
+            AxEWdraw1.WriteGroup(group, "cabinet.ewd")
+            MsgBox("save group to cabinet.ewd")
+        End If
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
@@ -143,7 +145,9 @@ Public Class Form1
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' Reassigning group makes later buttons act on the inserted copy, placed at {50,50,0}.
         group = AxEWdraw1.InsertGroupFromFile("cabinet.ewd", New Object() {50, 50, 0})
-        MsgBox("read group from cabinet.ewd")
+        If group > 0 Then
+            MsgBox("read group from cabinet.ewd")
+        End If
         AxEWdraw1.ZoomALL()
     End Sub
 
