@@ -153,12 +153,10 @@ Public Class Form1
 
 
     Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
-        Dim tempstr As String
         If group > 0 Then
             ' A positive ID only shows one was stored. IsGroup checks it still names a group.
             If AxEWdraw1.IsGroup(group) Then
-                tempstr = AxEWdraw1.GetGroupName(group)
-                MsgBox(tempstr)
+                MsgBox(AxEWdraw1.GetGroupName(group))
             End If
 
         End If
